@@ -26,5 +26,67 @@ Public Class DataGridBoolColumn
         InFaceMaxtoCode.Update2(3549, 0)
     End Sub
 
+    Public Sub New()
+        checkBox = New CheckBox()
+        checkBox.Visible = False
+    End Sub
+
+    Protected Overrides Sub SetDataGridInColumn(ByVal value As DataGrid)
+        MyBase.SetDataGridInColumn(value)
+        If value IsNot Nothing Then value.Controls.Add(checkBox)
+    End Sub
+
+    Protected Overrides Sub Edit(ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal bounds As Rectangle, ByVal [readOnly] As Boolean, ByVal instantText As String, ByVal cellIsVisible As Boolean)
+        cur = source
+        row = rowNum
+        checkBox.Checked = True.Equals(GetColumnValueAtRow(source, rowNum))
+        checkBox.Bounds = bounds
+        checkBox.Visible = True
+        isEditing = True
+    End Sub
+
+    Protected Overrides Function Commit(ByVal dataSource As CurrencyManager, ByVal rowNum As Integer) As Boolean
+        If isEditing Then
+            SetColumnValueAtRow(dataSource, rowNum, checkBox.Checked)
+            checkBox.Visible = False
+            isEditing = False
+        End If
+        Return True
+    End Function
+
+    Protected Overrides Sub Abort(ByVal rowNum As Integer)
+        checkBox.Visible = False
+        isEditing = False
+    End Sub
+
+    Protected Overrides Function GetMinimumHeight() As Integer
+        Return checkBox.PreferredSize.Height
+    End Function
+
+    Protected Overrides Function GetPreferredHeight(ByVal g As Graphics, ByVal value As Object) As Integer
+        Return checkBox.PreferredSize.Height
+    End Function
+
+    Protected Overrides Function GetPreferredSize(ByVal g As Graphics, ByVal value As Object) As Size
+        Return New Size(Width, checkBox.PreferredSize.Height)
+    End Function
+
+    Protected Overloads Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer)
+        Paint(g, bounds, source, rowNum, False)
+    End Sub
+
+    Protected Overloads Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal alignToRight As Boolean)
+        Paint(g, bounds, source, rowNum, New SolidBrush(DataGridTableStyle.BackColor), New SolidBrush(DataGridTableStyle.ForeColor), alignToRight)
+    End Sub
+
+    ''' <summary>
+    ''' The grid paints each cell through this overload, with its own brushes.
+    ''' </summary>
+    Protected Overloads Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As Brush, ByVal foreBrush As Brush, ByVal alignToRight As Boolean)
+        Dim box As New Rectangle(bounds.X + (bounds.Width - 13) \ 2, bounds.Y + (bounds.Height - 13) \ 2, 13, 13)
+        g.FillRectangle(backBrush, bounds)
+        ControlPaint.DrawCheckBox(g, box, IIf(True.Equals(GetColumnValueAtRow(source, rowNum)), ButtonState.Checked, ButtonState.Normal))
+    End Sub
+
 End Class
 End Namespace

@@ -33,5 +33,76 @@ Public Class DataGridColumnComBox
         InFaceMaxtoCode.Update2(1685, 0)
     End Sub
 
+    Public Sub New()
+        comBox = New ComboBox()
+        comBox.Visible = False
+    End Sub
+
+    Protected Overrides Sub SetDataGridInColumn(ByVal value As DataGrid)
+        MyBase.SetDataGridInColumn(value)
+        If value IsNot Nothing Then value.Controls.Add(comBox)
+    End Sub
+
+    Protected Overrides Sub Edit(ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal bounds As Rectangle, ByVal [readOnly] As Boolean, ByVal instantText As String, ByVal cellIsVisible As Boolean)
+        cur = source
+        row = rowNum
+        oldValue = Convert.ToString(GetColumnValueAtRow(source, rowNum))
+        comBox.SelectedIndex = comBox.FindStringExact(oldValue)
+        comBox.Bounds = bounds
+        comBox.Visible = True
+        isEditing = True
+    End Sub
+
+    ''' <summary>
+    ''' Text that does not convert to the column's type aborts the edit and returns False.
+    ''' </summary>
+    Protected Overrides Function Commit(ByVal dataSource As CurrencyManager, ByVal rowNum As Integer) As Boolean
+        If isEditing Then
+            typeConverter = TypeDescriptor.GetConverter(PropertyDescriptor.PropertyType)
+            Try
+                SetColumnValueAtRow(dataSource, rowNum, typeConverter.ConvertFromString(comBox.Text))
+            Catch
+                Abort(rowNum)
+                Return False
+            End Try
+            comBox.Visible = False
+            isEditing = False
+        End If
+        Return True
+    End Function
+
+    Protected Overrides Sub Abort(ByVal rowNum As Integer)
+        comBox.Text = oldValue
+        comBox.Visible = False
+        isEditing = False
+    End Sub
+
+    Protected Overrides Function GetMinimumHeight() As Integer
+        Return comBox.PreferredHeight
+    End Function
+
+    Protected Overrides Function GetPreferredHeight(ByVal g As Graphics, ByVal value As Object) As Integer
+        Return comBox.PreferredHeight
+    End Function
+
+    Protected Overrides Function GetPreferredSize(ByVal g As Graphics, ByVal value As Object) As Size
+        Return New Size(Width, comBox.PreferredHeight)
+    End Function
+
+    Protected Overloads Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer)
+        Paint(g, bounds, source, rowNum, False)
+    End Sub
+
+    Protected Overloads Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal alignToRight As Boolean)
+        Paint(g, bounds, source, rowNum, New SolidBrush(DataGridTableStyle.BackColor), New SolidBrush(DataGridTableStyle.ForeColor), alignToRight)
+    End Sub
+
+    ''' <summary>
+    ''' The grid paints each cell through this overload, with its own brushes.
+    ''' </summary>
+    Protected Overloads Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As Brush, ByVal foreBrush As Brush, ByVal alignToRight As Boolean)
+        PaintText(Me, g, bounds, backBrush, foreBrush, GetColumnValueAtRow(source, rowNum), format, strFrm)
+    End Sub
+
 End Class
 End Namespace
