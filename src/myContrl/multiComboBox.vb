@@ -19,15 +19,40 @@ Public Class multiComboBox
         InFaceMaxtoCode.Update2(4224, 0)
     End Sub
 
+    Public Sub New()
+        DrawMode = DrawMode.OwnerDrawFixed
+    End Sub
+
     Private colWidth() As Integer
     Private col() As String
+    ''' <summary>
+    ''' Comma-separated widths of the columns; the drop-down is as wide as all of them.
+    ''' </summary>
     Public WriteOnly Property colWidths() As String
         Set(ByVal Value As String)
+            colWidth = Array.ConvertAll(Value.Split(","c), AddressOf Integer.Parse)
+            DropDownWidth = colWidth.Sum()
         End Set
     End Property
+    ''' <summary>
+    ''' Comma-separated names of the members that each item shows side by side.
+    ''' </summary>
     Public WriteOnly Property cols() As String
         Set(ByVal Value As String)
+            col = Value.Split(","c)
         End Set
     End Property
+
+    Protected Overrides Sub OnDrawItem(ByVal e As DrawItemEventArgs)
+        e.DrawBackground()
+        If e.Index >= 0 AndAlso col IsNot Nothing Then
+            Dim x As Integer = e.Bounds.X
+            For i As Integer = 0 To col.Length - 1
+                e.Graphics.DrawString(Convert.ToString(FilterItemOnProperty(Items(e.Index), col(i))), e.Font, New SolidBrush(e.ForeColor), x, e.Bounds.Y)
+                x += colWidth(i)
+            Next
+        End If
+        e.DrawFocusRectangle()
+    End Sub
 End Class
 End Namespace
