@@ -7,6 +7,8 @@ namespace myControl
     [DefaultProperty("Text"), ToolboxData("<{0}:TextWriter runat=server></{0}:TextWriter>")]
     public partial class TextWriter : System.Web.UI.WebControls.WebControl
     {
+        private string text;
+
         /// <summary>
         /// DefaultValue only informs the designer; it never initializes the field.
         /// </summary>

@@ -1,0 +1,77 @@
+using System;
+using System.Drawing;
+using System.IO;
+using System.Web.UI;
+using System.Windows.Forms;
+using Xunit;
+
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
+public class ControlTests
+{
+    [Fact]
+    public void UserControl1RaisesMyTextChangedAndPaintsGreen()
+    {
+        var control = new MyControl.UserControl1();
+        var form = new Form();
+        form.Controls.Add(control);
+        form.Show();
+        int raised = 0;
+        control.MyTextChanged += (s, e) => raised++;
+        control.ControlText = "abc";
+        Assert.Equal(1, raised);
+        Assert.Equal("abc", control.ControlText);
+        control.Refresh();
+        var image = new Bitmap(control.Width, control.Height);
+        control.DrawToBitmap(image, new Rectangle(0, 0, control.Width, control.Height));
+        Assert.Equal(Color.Green.ToArgb(), image.GetPixel(1, 1).ToArgb());
+        form.Close();
+    }
+
+    [Fact]
+    public void ExComboxKeepsCodesPerEntry()
+    {
+        var combo = new MyControl.exCombox();
+        combo.setTag(0, " a1 ");
+        combo.setTag(1, new[] { "x", "y" });
+        Assert.Equal("a1", combo.getTag(0));
+        Assert.Equal(new[] { "x", "y" }, combo.getTags(1));
+        combo.setTag(0, "b2");
+        Assert.Equal("b2", combo.getTag(0));
+        Assert.Equal(0, combo.getIndex("b2"));
+        Assert.Equal(-1, combo.getIndex("a1"));
+        Assert.Throws<InvalidCastException>(() => combo.getTags(0));
+    }
+
+    [Fact]
+    public void ExListKeepsCodesPerEntry()
+    {
+        var list = new MyControl.exList();
+        list.setTag(0, " a1 ");
+        list.setTag(1, new[] { "x", "y" });
+        Assert.Equal("a1", list.getTag(0));
+        Assert.Equal(new[] { "x", "y" }, list.getTags(1));
+        list.setTag(0, "b2");
+        Assert.Equal("b2", list.getTag(0));
+        Assert.Throws<InvalidCastException>(() => list.getTags(0));
+    }
+
+    static string Render(System.Web.UI.Control control)
+    {
+        var text = new StringWriter();
+        control.RenderControl(new HtmlTextWriter(text));
+        return text.ToString();
+    }
+
+    [Fact]
+    public void TextWriterRendersOnlyItsText()
+    {
+        Assert.Equal("hello", Render(new myControl.TextWriter { Text = "hello" }));
+    }
+
+    [Fact]
+    public void StudyButtonRendersItsCaption()
+    {
+        Assert.Contains("Press", Render(new StudyCsharp.MyControl { Text = "Press" }));
+    }
+}
