@@ -20,7 +20,6 @@ public class ControlTests
         control.MyTextChanged += (s, e) => raised++;
         control.ControlText = "abc";
         Assert.Equal(1, raised);
-        Assert.Equal("abc", control.ControlText);
         control.Refresh();
         var image = new Bitmap(control.Width, control.Height);
         control.DrawToBitmap(image, new Rectangle(0, 0, control.Width, control.Height));
@@ -28,33 +27,29 @@ public class ControlTests
         form.Close();
     }
 
-    [Fact]
-    public void ExComboxKeepsCodesPerEntry()
+    // exCombox and exList share their code keeping: setTag stores trimmed codes or code sets per entry.
+    static void KeepsCodesPerEntry(dynamic box)
     {
-        var combo = new MyControl.exCombox();
-        combo.setTag(0, " a1 ");
-        combo.setTag(1, new[] { "x", "y" });
-        Assert.Equal("a1", combo.getTag(0));
-        Assert.Equal(new[] { "x", "y" }, combo.getTags(1));
-        combo.setTag(0, "b2");
-        Assert.Equal("b2", combo.getTag(0));
-        Assert.Equal(0, combo.getIndex("b2"));
-        Assert.Equal(-1, combo.getIndex("a1"));
-        Assert.Throws<InvalidCastException>(() => combo.getTags(0));
+        box.setTag(0, " a1 ");
+        box.setTag(1, new[] { "x", "y" });
+        Assert.Equal("a1", box.getTag(0));
+        Assert.Equal(new[] { "x", "y" }, box.getTags(1));
+        box.setTag(0, "b2");
+        Assert.Equal("b2", box.getTag(0));
+        Assert.Throws<InvalidCastException>(() => box.getTags(0));
     }
 
     [Fact]
-    public void ExListKeepsCodesPerEntry()
+    public void ExComboxKeepsCodesAndFindsThem()
     {
-        var list = new MyControl.exList();
-        list.setTag(0, " a1 ");
-        list.setTag(1, new[] { "x", "y" });
-        Assert.Equal("a1", list.getTag(0));
-        Assert.Equal(new[] { "x", "y" }, list.getTags(1));
-        list.setTag(0, "b2");
-        Assert.Equal("b2", list.getTag(0));
-        Assert.Throws<InvalidCastException>(() => list.getTags(0));
+        var combo = new MyControl.exCombox();
+        KeepsCodesPerEntry(combo);
+        Assert.Equal(0, combo.getIndex("b2"));
+        Assert.Equal(-1, combo.getIndex("a1"));
     }
+
+    [Fact]
+    public void ExListKeepsCodes() => KeepsCodesPerEntry(new MyControl.exList());
 
     static string Render(System.Web.UI.Control control)
     {

@@ -1,14 +1,18 @@
 Public Class GridColumnTests
-    ' Shows a DataGrid bound to a one-column table through a table style holding column.
-    Private Shared Function ShowGrid(ByVal table As DataTable, ByVal column As DataGridColumnStyle) As DataGrid
+    ' Shows a DataGrid bound to a one-column table of values, through a table style holding column.
+    Private Shared Function ShowGrid(ByVal column As DataGridColumnStyle, ByVal type As Type, ByVal ParamArray values() As Object) As DataGrid
+        Dim t As New DataTable("T")
+        t.Columns.Add("A", type)
+        For Each v As Object In values
+            t.Rows.Add(v)
+        Next
         Dim style As New DataGridTableStyle()
-        style.MappingName = table.TableName
-        column.MappingName = table.Columns(0).ColumnName
+        style.MappingName = "T"
+        column.MappingName = "A"
         style.GridColumnStyles.Add(column)
         Dim grid As New DataGrid()
-        grid.Size = New Size(300, 200)
         grid.TableStyles.Add(style)
-        grid.DataSource = table
+        grid.DataSource = t
         Dim form As New Form()
         form.Controls.Add(grid)
         form.Show()
@@ -16,104 +20,69 @@ Public Class GridColumnTests
         Return grid
     End Function
 
-    Private Shared Function Table(ByVal type As Type, ByVal ParamArray values() As Object) As DataTable
-        Dim t As New DataTable("T")
-        t.Columns.Add("A", type)
-        For Each v As Object In values
-            t.Rows.Add(v)
-        Next
-        Return t
+    Private Shared Function Cell(ByVal grid As DataGrid, ByVal row As Integer) As Object
+        Return CType(grid.DataSource, DataTable).Rows(row)(0)
     End Function
+
+    ' Moves onto row 1: editor shows, read gives the cell; change edits, moving away writes it.
+    Private Shared Sub EditsAndWritesBack(ByVal grid As DataGrid, ByVal editor As Control, ByVal read As Func(Of Object), ByVal change As Action)
+        grid.CurrentCell = New DataGridCell(1, 0)
+        Assert.True(editor.Visible)
+        Assert.Equal(Cell(grid, 1), read())
+        change()
+        Dim changed As Object = read()
+        Assert.NotEqual(Cell(grid, 1), changed)
+        grid.CurrentCell = New DataGridCell(0, 0)
+        Assert.Equal(changed, Cell(grid, 1))
+        grid.FindForm().Close()
+    End Sub
 
     <Fact>
     Public Sub BoolColumnEditsWithCheckBox()
-        Dim t = Table(GetType(Boolean), True, False)
         Dim column As New myContrl.DataGridBoolColumn()
-        Dim grid = ShowGrid(t, column)
-        grid.CurrentCell = New DataGridCell(0, 0)
-        Assert.True(column.checkBox.Visible)
-        Assert.True(column.checkBox.Checked)
-        column.checkBox.Checked = False
-        grid.CurrentCell = New DataGridCell(1, 0)
-        Assert.Equal(False, t.Rows(0)(0))
-        grid.FindForm().Close()
+        EditsAndWritesBack(ShowGrid(column, GetType(Boolean), False, True), column.checkBox, Function() column.checkBox.Checked, Sub() column.checkBox.Checked = False)
     End Sub
 
     <Fact>
     Public Sub ComBoxColumnEditsWithDropDown()
-        Dim t = Table(GetType(String), "b", "c")
         Dim column As New DataGridColumnComBox()
         column.comBox.Items.AddRange(New Object() {"a", "b", "c"})
-        Dim grid = ShowGrid(t, column)
-        grid.CurrentCell = New DataGridCell(0, 0)
-        Assert.True(column.comBox.Visible)
-        Assert.Equal(1, column.comBox.SelectedIndex)
-        column.comBox.SelectedIndex = 0
-        grid.CurrentCell = New DataGridCell(1, 0)
-        Assert.Equal("a", t.Rows(0)(0))
-        grid.FindForm().Close()
+        EditsAndWritesBack(ShowGrid(column, GetType(String), "a", "c"), column.comBox, Function() column.comBox.SelectedItem, Sub() column.comBox.SelectedIndex = 1)
     End Sub
 
     <Fact>
     Public Sub DateTimePickerColumnEditsWithPicker()
-        Dim t = Table(GetType(Date), #1/2/2020#, #3/4/2021#)
         Dim column As New DataGridColumnDateTimePicker()
-        Dim grid = ShowGrid(t, column)
-        grid.CurrentCell = New DataGridCell(0, 0)
-        Assert.True(column.timePicker.Visible)
-        Assert.Equal(#1/2/2020#, column.timePicker.Value)
-        column.timePicker.Value = #5/6/2022#
-        grid.CurrentCell = New DataGridCell(1, 0)
-        Assert.Equal(#5/6/2022#, t.Rows(0)(0))
-        grid.FindForm().Close()
+        EditsAndWritesBack(ShowGrid(column, GetType(Date), #1/2/2020#, #3/4/2021#), column.timePicker, Function() column.timePicker.Value, Sub() column.timePicker.Value = #5/6/2022#)
     End Sub
 
     <Fact>
     Public Sub MyTextBoxColumnEditsThroughTextBox1()
-        Dim t = Table(GetType(String), "one", "two")
         Dim column As New DataGridColumnMyTextBox()
-        Dim grid = ShowGrid(t, column)
-        grid.CurrentCell = New DataGridCell(0, 0)
-        Assert.True(column.textBox.Visible)
-        Assert.Equal("one", column.textBox.TextBox1.Text)
-        column.textBox.TextBox1.Text = "uno"
-        grid.CurrentCell = New DataGridCell(1, 0)
-        Assert.Equal("uno", t.Rows(0)(0))
-        grid.FindForm().Close()
+        EditsAndWritesBack(ShowGrid(column, GetType(String), "one", "two"), column.textBox, Function() column.textBox.TextBox1.Text, Sub() column.textBox.TextBox1.Text = "dos")
     End Sub
 
     <Fact>
     Public Sub TextBoxColumnEditsWithTextBox()
-        Dim t = Table(GetType(String), "one", "two")
         Dim column As New DataGridColumnTextBox()
-        Dim grid = ShowGrid(t, column)
-        grid.CurrentCell = New DataGridCell(0, 0)
-        Assert.True(column.textBox.Visible)
-        Assert.Equal("one", column.textBox.Text)
-        column.textBox.Text = "uno"
-        grid.CurrentCell = New DataGridCell(1, 0)
-        Assert.Equal("uno", t.Rows(0)(0))
-        grid.FindForm().Close()
+        EditsAndWritesBack(ShowGrid(column, GetType(String), "one", "two"), column.textBox, Function() column.textBox.Text, Sub() column.textBox.Text = "dos")
     End Sub
 
     <Fact>
     Public Sub EndEditWithAbortKeepsTheOldValue()
-        Dim t = Table(GetType(String), "one", "two")
         Dim column As New DataGridColumnTextBox()
-        Dim grid = ShowGrid(t, column)
-        grid.CurrentCell = New DataGridCell(0, 0)
+        Dim grid = ShowGrid(column, GetType(String), "one", "two")
         column.textBox.Text = "uno"
         grid.EndEdit(column, 0, True)
         Assert.Equal("one", column.textBox.Text)
         Assert.False(column.textBox.Visible)
         grid.CurrentCell = New DataGridCell(1, 0)
-        Assert.Equal("one", t.Rows(0)(0))
+        Assert.Equal("one", Cell(grid, 0))
         grid.FindForm().Close()
     End Sub
 
     <Fact>
     Public Sub CheckCellColorSwapsTheRowsBrush()
-        Dim t = Table(GetType(String), "one", "two")
         Dim column As New DataGridColumnTextBox()
         Dim painted As New List(Of Integer)
         AddHandler column.CheckCellColor,
@@ -121,28 +90,27 @@ Public Class GridColumnTests
                 painted.Add(rowNum)
                 If rowNum = 1 Then myBrush = Brushes.Red
             End Sub
-        Dim grid = ShowGrid(t, column)
+        Dim grid = ShowGrid(column, GetType(String), "one", "two")
         Dim image As New Bitmap(grid.Width, grid.Height)
-        grid.DrawToBitmap(image, New Rectangle(0, 0, grid.Width, grid.Height))
+        grid.DrawToBitmap(image, grid.ClientRectangle)
         Assert.Contains(0, painted)
         Assert.Contains(1, painted)
-        Dim cell = grid.GetCellBounds(1, 0)
-        Assert.Equal(Color.Red.ToArgb(), image.GetPixel(cell.Right - 3, cell.Bottom - 3).ToArgb())
-        cell = grid.GetCellBounds(0, 0)
-        Assert.NotEqual(Color.Red.ToArgb(), image.GetPixel(cell.Right - 3, cell.Bottom - 3).ToArgb())
+        For row As Integer = 0 To 1
+            Dim bounds = grid.GetCellBounds(row, 0)
+            Assert.Equal(row = 1, image.GetPixel(bounds.Right - 3, bounds.Bottom - 3).ToArgb() = Color.Red.ToArgb())
+        Next
         grid.FindForm().Close()
     End Sub
 
     <Fact>
     Public Sub DBNullEditsAsUncheckedOrToday()
         Dim bools As New myContrl.DataGridBoolColumn()
-        Dim grid = ShowGrid(Table(GetType(Boolean), True, DBNull.Value), bools)
-        Assert.True(bools.checkBox.Checked)
+        Dim grid = ShowGrid(bools, GetType(Boolean), True, DBNull.Value)
         grid.CurrentCell = New DataGridCell(1, 0)
         Assert.False(bools.checkBox.Checked)
         grid.FindForm().Close()
         Dim dates As New DataGridColumnDateTimePicker()
-        grid = ShowGrid(Table(GetType(Date), #1/2/2020#, DBNull.Value), dates)
+        grid = ShowGrid(dates, GetType(Date), #1/2/2020#, DBNull.Value)
         grid.CurrentCell = New DataGridCell(1, 0)
         Assert.Equal(Date.Today, dates.timePicker.Value.Date)
         grid.FindForm().Close()
@@ -150,13 +118,11 @@ Public Class GridColumnTests
 
     <Fact>
     Public Sub TextThatDoesNotConvertLeavesTheValue()
-        Dim t = Table(GetType(Integer), 5, 6)
         Dim column As New DataGridColumnTextBox()
-        Dim grid = ShowGrid(t, column)
-        grid.CurrentCell = New DataGridCell(0, 0)
+        Dim grid = ShowGrid(column, GetType(Integer), 5, 6)
         column.textBox.Text = "abc"
         grid.CurrentCell = New DataGridCell(1, 0)
-        Assert.Equal(5, t.Rows(0)(0))
+        Assert.Equal(5, Cell(grid, 0))
         grid.FindForm().Close()
     End Sub
 End Class

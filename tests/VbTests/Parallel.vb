@@ -1,1 +1,0 @@
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
