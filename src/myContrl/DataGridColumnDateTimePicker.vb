@@ -85,9 +85,6 @@ Public Class DataGridColumnDateTimePicker
         Paint(g, bounds, source, rowNum, New SolidBrush(DataGridTableStyle.BackColor), New SolidBrush(DataGridTableStyle.ForeColor), alignToRight)
     End Sub
 
-    ''' <summary>
-    ''' The grid paints each cell through this overload, with its own brushes.
-    ''' </summary>
     Protected Overloads Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As Brush, ByVal foreBrush As Brush, ByVal alignToRight As Boolean)
         PaintText(Me, g, bounds, backBrush, foreBrush, GetColumnValueAtRow(source, rowNum), format, strFrm)
     End Sub

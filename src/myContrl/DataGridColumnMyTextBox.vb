@@ -52,9 +52,6 @@ Public Class DataGridColumnMyTextBox
         isEditing = True
     End Sub
 
-    ''' <summary>
-    ''' Text that does not convert to the column's type aborts the edit and returns False.
-    ''' </summary>
     Protected Overrides Function Commit(ByVal dataSource As CurrencyManager, ByVal rowNum As Integer) As Boolean
         If isEditing Then
             typeConverter = TypeDescriptor.GetConverter(PropertyDescriptor.PropertyType)
@@ -96,9 +93,6 @@ Public Class DataGridColumnMyTextBox
         Paint(g, bounds, source, rowNum, New SolidBrush(DataGridTableStyle.BackColor), New SolidBrush(DataGridTableStyle.ForeColor), alignToRight)
     End Sub
 
-    ''' <summary>
-    ''' The grid paints each cell through this overload, with its own brushes.
-    ''' </summary>
     Protected Overloads Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As Brush, ByVal foreBrush As Brush, ByVal alignToRight As Boolean)
         PaintText(Me, g, bounds, backBrush, foreBrush, GetColumnValueAtRow(source, rowNum), format, strFrm)
     End Sub

@@ -3,7 +3,6 @@ Namespace myContrl
 Partial Class myTextBox
     Inherits System.Windows.Forms.UserControl
 
-    'UserControl 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
@@ -18,7 +17,6 @@ Partial Class myTextBox
     'Windows 窗体设计器所必需的
     Private components As System.ComponentModel.IContainer
 
-    '注意: 以下过程是 Windows 窗体设计器所必需的
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.TextBox1 = New System.Windows.Forms.TextBox
