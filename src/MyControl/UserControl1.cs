@@ -61,7 +61,7 @@ this.Paint += new System.Windows.Forms.PaintEventHandler(this.UserControl1_Paint
 			SizeF size = e.Graphics.MeasureString(MyText, this.Font);
 			float x = this.ClientRectangle.Width / 2 - size.Width / 2;
 			float y = this.ClientRectangle.Height/ 2 - size.Height/ 2;
-			e.Graphics.DrawString(MyText, this.Font, new SolidBrush(Color.Black), x, y);
+			e.Graphics.DrawString(MyText, this.Font, Brushes.Black, x, y);
 			// BackColor is set inside Paint, so the green background only applies after the first
 			// paint.
 			this.BackColor = System.Drawing.Color.Green;

@@ -11,6 +11,8 @@ namespace StudyCsharp
         /// </summary>
         public string Text { get; set; }
 
+        protected override System.Web.UI.HtmlTextWriterTag TagKey => System.Web.UI.HtmlTextWriterTag.Button;
+
         /// <summary>
         /// Writes only this caption as the button's content.
         /// </summary>

@@ -67,6 +67,6 @@ public class ControlTests
     [Fact]
     public void StudyButtonRendersItsCaption()
     {
-        Assert.Contains("Press", Render(new StudyCsharp.MyControl { Text = "Press" }));
+        Assert.EndsWith(">Press</button>", Render(new StudyCsharp.MyControl { Text = "Press" }));
     }
 }
