@@ -47,10 +47,12 @@ Public Class multiComboBox
         e.DrawBackground()
         If e.Index >= 0 AndAlso col IsNot Nothing Then
             Dim x As Integer = e.Bounds.X
-            For i As Integer = 0 To col.Length - 1
-                e.Graphics.DrawString(Convert.ToString(FilterItemOnProperty(Items(e.Index), col(i))), e.Font, New SolidBrush(e.ForeColor), x, e.Bounds.Y)
-                x += colWidth(i)
-            Next
+            Using fore As New SolidBrush(e.ForeColor)
+                For i As Integer = 0 To col.Length - 1
+                    e.Graphics.DrawString(Convert.ToString(FilterItemOnProperty(Items(e.Index), col(i))), e.Font, fore, x, e.Bounds.Y)
+                    x += colWidth(i)
+                Next
+            End Using
         End If
         e.DrawFocusRectangle()
     End Sub
