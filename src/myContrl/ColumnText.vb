@@ -14,7 +14,7 @@ Friend Module ColumnText
             text = String.Format("{0:" & format & "}", value)
         End If
         g.FillRectangle(backBrush, bounds)
-        g.DrawString(text, column.DataGridTableStyle.DataGrid.Font, foreBrush, RectangleF.op_Implicit(bounds), strFrm)
+        g.DrawString(text, column.DataGridTableStyle.DataGrid.Font, foreBrush, bounds, strFrm)
     End Sub
 End Module
 End Namespace
