@@ -48,9 +48,10 @@ namespace MyControl
 		/// the contents of this method with the code editor.
 		/// </summary>
 		private void InitializeComponent()
-		{			this.Name = "UserControl1";
-this.Size = new System.Drawing.Size(136, 128);
-this.Paint += new System.Windows.Forms.PaintEventHandler(this.UserControl1_Paint);
+		{
+			this.Name = "UserControl1";
+			this.Size = new System.Drawing.Size(136, 128);
+			this.Paint += new System.Windows.Forms.PaintEventHandler(this.UserControl1_Paint);
 		}
 		#endregion
 
